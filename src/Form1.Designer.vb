@@ -183,7 +183,7 @@ Partial Class Form1
         Me.Button4.Name = "Button4"
         Me.Button4.Size = New System.Drawing.Size(159, 39)
         Me.Button4.TabIndex = 13
-        Me.Button4.Text = "覆盖另存为"
+        Me.Button4.Text = "刷新列表"
         Me.Button4.UseVisualStyleBackColor = False
         '
         'Button5
@@ -194,7 +194,7 @@ Partial Class Form1
         Me.Button5.Name = "Button5"
         Me.Button5.Size = New System.Drawing.Size(159, 39)
         Me.Button5.TabIndex = 14
-        Me.Button5.Text = "解锁 / 锁定"
+        Me.Button5.Text = "覆盖另存为"
         Me.Button5.UseVisualStyleBackColor = False
         '
         'Button6
@@ -205,7 +205,7 @@ Partial Class Form1
         Me.Button6.Name = "Button6"
         Me.Button6.Size = New System.Drawing.Size(159, 39)
         Me.Button6.TabIndex = 15
-        Me.Button6.Text = "编辑械谱"
+        Me.Button6.Text = "解锁 / 锁定"
         Me.Button6.UseVisualStyleBackColor = False
         '
         'Label6
