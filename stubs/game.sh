@@ -1,7 +1,8 @@
 #!/bin/sh
 # Plain stand-in for the game, which is what writes the saves: for each number given,
 # it writes a save-N.data of some random bytes into the game's save folder, as this
-# program sees it on Linux (the folder and each save are one name with backslashes, in the working directory).
+# program sees it on Linux: the folder and each save are one name with backslashes,
+# in the working directory.
 # Use: sh stubs/game.sh 0 1 5
 dir="C:\\Users\\$(id -un)\\appdata\\locallow\\Supermarket_Together\\save\\"
 mkdir -p "$dir"
