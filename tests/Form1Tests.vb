@@ -7,9 +7,9 @@ Public Class Form1Tests
     Private ReadOnly timer As New Timer With {.Interval = 50}
     Private ReadOnly captions As New List(Of String)
     Private ReadOnly pending As New Queue(Of Object)
+    Private ReadOnly work As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
 
     Public Sub New()
-        Dim work = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(work)
         Directory.SetCurrentDirectory(work)
         AddHandler timer.Tick, AddressOf Reply
@@ -19,6 +19,7 @@ Public Class Form1Tests
     Public Sub Dispose() Implements IDisposable.Dispose
         timer.Dispose()
         form.Dispose()
+        Directory.Delete(work, True)
     End Sub
 
     ' Lays down save files in the game's save folder, each holding its own name.
