@@ -58,8 +58,9 @@ Public Class Form1Tests
         Return CType(form.Controls(name), T)
     End Function
 
-    Private Sub Press(button As String)
-        Control(Of Button)(button).PerformClick()
+    ' Presses the button that carries this caption, as a user picks it by its text.
+    Private Sub Press(caption As String)
+        form.Controls.OfType(Of Button).Single(Function(b) b.Text = caption).PerformClick()
     End Sub
 
     Private Sub ShowAndSelect(index As Integer)
@@ -88,7 +89,7 @@ Public Class Form1Tests
         ShowAndSelect(0)
         File.Delete(saveDir & "save-2.data")
         Saves("save-5.data")
-        Press("Button4")
+        Press("刷新列表")
         Assert.Equal({"save-1.data", "save-5.data"}, Items())
         Assert.Equal("-", Control(Of TextBox)("TextBox4").Text)
         Assert.False(Control(Of Label)("Label6").Visible)
@@ -116,17 +117,17 @@ Public Class Form1Tests
         Saves("save-1.data")
         form.Show()
         Answer(external, DialogResult.OK)
-        Press("Button1")
+        Press("外部存档载入")
         Assert.Equal("new", File.ReadAllText(saveDir & "save-7.data"))
         Assert.Equal({"save-1.data", "save-7.data"}, Items())
 
         File.WriteAllText(saveDir & "save-7.data", "old")
         File.SetAttributes(saveDir & "save-7.data", FileAttributes.ReadOnly)
         Answer(external, DialogResult.Cancel)
-        Press("Button1")
+        Press("外部存档载入")
         Assert.Equal("old", File.ReadAllText(saveDir & "save-7.data"))
         Answer(external, DialogResult.OK, DialogResult.OK)
-        Press("Button1")
+        Press("外部存档载入")
         Assert.Equal("new", File.ReadAllText(saveDir & "save-7.data"))
     End Sub
 
@@ -135,7 +136,7 @@ Public Class Form1Tests
         Saves("save-4.data")
         ShowAndSelect(0)
         Answer(DialogResult.OK)
-        Press("Button2")
+        Press("以游戏内存档另存")
         Assert.Equal("save-4.data", File.ReadAllText(saveDir & "\save-save-4.data"))
         Assert.Equal({"存档已生效 - 游戏存档管理工具"}, captions)
     End Sub
@@ -146,13 +147,13 @@ Public Class Form1Tests
         File.WriteAllText(saveDir & "\save-save-1.data", "copy")
         ShowAndSelect(0)
         Answer(DialogResult.OK, DialogResult.OK)
-        Press("Button5")
+        Press("覆盖另存为")
         Assert.Equal("copy", File.ReadAllText(saveDir & "save-1.data"))
 
         Control(Of ListBox)("ListBox1").SelectedIndex = 1
         captions.Clear()
         Answer(DialogResult.OK)
-        Press("Button5")
+        Press("覆盖另存为")
         Assert.Equal({"文件不存在 - 游戏存档管理工具"}, captions)
         Assert.Equal("save-2.data", File.ReadAllText(saveDir & "save-2.data"))
     End Sub
@@ -163,7 +164,7 @@ Public Class Form1Tests
         File.SetAttributes(saveDir & "save-1.data", FileAttributes.ReadOnly)
         ShowAndSelect(0)
         Answer(DialogResult.OK)
-        Press("Button3")
+        Press("删除")
         Assert.False(File.Exists(saveDir & "save-1.data"))
         Assert.Equal({"save-2.data"}, Items())
     End Sub
@@ -173,10 +174,10 @@ Public Class Form1Tests
         Saves("save-1.data")
         ShowAndSelect(0)
         Answer(DialogResult.OK, DialogResult.OK)
-        Press("Button6")
+        Press("解锁 / 锁定")
         Assert.True(New FileInfo(saveDir & "save-1.data").IsReadOnly)
         Assert.Equal("已锁定", Control(Of TextBox)("TextBox3").Text)
-        Press("Button6")
+        Press("解锁 / 锁定")
         Assert.False(New FileInfo(saveDir & "save-1.data").IsReadOnly)
         Assert.Equal("未锁定", Control(Of TextBox)("TextBox3").Text)
     End Sub
@@ -193,7 +194,7 @@ Public Class Form1Tests
         Saves("save-1.data")
         form.Show()
         Answer(DialogResult.OK)
-        Press("Button3")
+        Press("删除")
         Assert.Equal({"文件不存在 - 游戏存档管理工具"}, captions)
         Assert.True(File.Exists(saveDir & "save-1.data"))
     End Sub
