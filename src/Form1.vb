@@ -10,9 +10,8 @@ Public Class Form1
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         '读取用户名
         Dim username As String = New String(Chr(32), 50)
-        Dim statint As Integer
         Dim buflen As Integer = 50
-        statint = GetUserName(username, buflen)
+        GetUserName(username, buflen)
         '初始路径
         savePath = "C:\Users\" + Strings.Left(username, InStr(username, Chr(0)) - 1) + "\appdata\locallow\Supermarket_Together\save\"
         Me.Visible = True
@@ -134,9 +133,8 @@ Public Class Form1
         End If
         Try
             Dim username As String = New String(Chr(32), 50)
-            Dim statint As Integer
             Dim buflen As Integer = 50
-            statint = GetUserName(username, buflen)
+            GetUserName(username, buflen)
             '尝试强制创建游戏主目录
             System.IO.Directory.CreateDirectory("C:\Users\" + Strings.Left(username, InStr(username, Chr(0)) - 1) + "\appdata\locallow\Supermarket_Together")
             If My.Computer.FileSystem.FileExists(savePath & "\save-" & ListBox1.Items.Item(ListBox1.SelectedIndices(0)).ToString) = True Then
