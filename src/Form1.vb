@@ -241,7 +241,7 @@ Public Class Form1
     Private Sub TextBox4_MouseDoubleClick(sender As Object, e As MouseEventArgs) Handles TextBox4.MouseDoubleClick
         If ListBox1.SelectedIndices.Count > 0 Then
             ' This opens the save folder, not the file, and only while a save is selected.
-            Process.Start("explorer.exe", CStr(savePath))
+            Process.Start("explorer.exe", savePath)
         End If
     End Sub
 End Class

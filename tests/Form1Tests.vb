@@ -44,7 +44,7 @@ Public Class Form1Tests
         Dim reply = If(pending.Count > 0, pending.Dequeue(), DialogResult.Cancel)
         If TypeOf reply Is String Then
             dialog.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = reply
-            CType(dialog.AcceptButton, Button).PerformClick()
+            dialog.AcceptButton.PerformClick()
         Else
             dialog.DialogResult = reply
         End If
